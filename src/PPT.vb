@@ -178,12 +178,12 @@ Public Class PPT
     ''' </summary>
     Private Function getNewImageName(folder As String, imageName As String, ext As String) As String
         Dim n As Integer = 1
-        If My.Computer.FileSystem.FileExists(folder & "\" & imageName & ext) = False Then
-            Return folder & "\" & imageName & ext
+        If My.Computer.FileSystem.FileExists(Path.Combine(folder, imageName & ext)) = False Then
+            Return Path.Combine(folder, imageName & ext)
         Else
             Dim f As String
             Do
-                f = String.Format("{0}\{1}-{2}{3}", folder, imageName, n, ext)
+                f = Path.Combine(folder, String.Format("{0}-{1}{2}", imageName, n, ext))
                 If My.Computer.FileSystem.FileExists(f) = False Then
                     Return f
                 End If
@@ -386,7 +386,7 @@ BlankPageHandle:
             ' The large slot spans two columns and two rows, including the gaps between them.
             Dim r As New Rectangle(ps.PiecingMargins, ps.PiecingMargins, imgSize.Width * 2 + ps.ImageColumnSpacing, imgSize.Height * 2 + ps.ImageRowSpacing)
             listResult.Add(r)
-            pieceH = imgSize.Height * 2 + ps.PiecingMargins
+            pieceH = imgSize.Height * 2 + ps.ImageRowSpacing + ps.PiecingMargins * 2
             imgCount -= 1
 
             For i = 0 To 1
@@ -433,7 +433,7 @@ IMGEND:
             Dim top As Integer = ps.PiecingMargins + imgH + ps.ImageRowSpacing
             Dim r As New Rectangle(ps.PiecingMargins, ps.PiecingMargins, totalW, imgH)
             listResult.Add(r)
-            pieceH = imgH + ps.PiecingMargins
+            pieceH = imgH + ps.PiecingMargins * 2
             imgCount -= 1
 
             While top + imgSize.Height + ps.PiecingMargins <= ps.PiecingMaxHeight
