@@ -50,8 +50,10 @@ Public Class PPT
         For n = 0 To files.Count - 1
             Dim g As Graphics = Nothing
             Dim img As Bitmap = Nothing
+            Dim ppt As Presentation = Nothing
+            Dim saving = False
             Try
-                Dim ppt = New Presentation(files(n))
+                ppt = New Presentation(files(n))
                 Dim slideCount = ppt.Slides.Count
                 Dim slideSize = getImageSize(ps, ppt.SlideSize.Size)
 
@@ -85,7 +87,9 @@ Public Class PPT
                                 If run = False Then
                                     Return
                                 End If
+                                saving = True
                                 saveImg(ps, img, files(n))
+                                saving = False
                                 img.Dispose()
                                 g.Dispose()
                             End If
@@ -115,6 +119,10 @@ Public Class PPT
                     End If
 
                 Next
+                ' With no slide shown there is no sheet to report or save.
+                If img Is Nothing Then
+                    Continue For
+                End If
                 ' Slots still queued are the unused cells of the last sheet, since rows are always
                 ' laid out whole.
                 If ps.RepairBlank Then
@@ -124,19 +132,24 @@ Public Class PPT
                 If run = False Then
                     Return
                 End If
+                saving = True
                 saveImg(ps, img, files(n))
 
-            Catch ex As Exception
+            Catch ex As Exception When saving = False
 
             Finally
                 ' Runs after every Return above as well. When the callback stopped the run,
                 ' Finished is sent here, because the Return skips the call after the loop. A file
-                ' that fails to open or render is skipped without a File callback.
+                ' that fails to open or render is skipped without a File callback. A sheet that
+                ' fails to save ends the run with its exception, and Finished is not sent.
                 If img IsNot Nothing Then
                     img.Dispose()
                 End If
                 If g IsNot Nothing Then
                     g.Dispose()
+                End If
+                If ppt IsNot Nothing Then
+                    ppt.Dispose()
                 End If
                 If run = False Then
                     cb(ProgressType.Finished, 0, 0, Nothing)

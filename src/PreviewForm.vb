@@ -16,16 +16,20 @@ Public Class PreviewForm
         Dim img As Image = Nothing
         ' Returning False at the first finished sheet stops the run before it is saved, so only
         ' one sheet is built.
-        ppt.CreatePiecing(_ps, Function(pt, sum, c, tmpImg) As Boolean
-                                   If pt = ProgressType.File Then
+        Try
+            ppt.CreatePiecing(_ps, Function(pt, sum, c, tmpImg) As Boolean
+                                       If pt = ProgressType.File Then
 
-                                       ' Cloned because the sheet is disposed after the callback
-                                       ' returns.
-                                       img = tmpImg.Clone()
-                                       Return False
-                                   End If
-                                   Return True
-                               End Function)
+                                           ' Cloned because the sheet is disposed after the callback
+                                           ' returns.
+                                           img = tmpImg.Clone()
+                                           Return False
+                                       End If
+                                       Return True
+                                   End Function)
+        Catch ex As Exception
+            ' A folder that cannot be read gives an empty preview, as one without presentations does.
+        End Try
         If Me.IsDisposed = False Then
             Me.Invoke(Sub()
                           setImage(img)

@@ -7,7 +7,7 @@ Public Class TextBoxEx
     Const WM_PAINT As Integer = &HF&
     Const WM_SETFOCUS As Integer = &H7&
 
-    Dim sb As New SolidBrush(Color.FromName("Gray"))
+    Dim sb As Brush = Brushes.Gray
 
     Dim tinfo As New ToolTip
 

@@ -75,6 +75,8 @@ Public Class PPTTests
         Assert.Equal(12, events.Where(Function(e) e.StartsWith("Slide")).Count())
         Assert.Contains("Slide 9 9", events)
         Assert.Equal({"File 2 1", "File 2 2", "Finished 0 0"}, events.Where(Function(e) Not e.StartsWith("Slide")).OrderBy(Function(e) e))
+        ' A sheet that cannot be saved ends the run with its error.
+        Assert.ThrowsAny(Of Exception)(Sub() run(New PiecingSetting With {.SaveFolder = Path.Combine(dir, "missing")}))
     End Sub
 
     <Fact>
@@ -176,6 +178,27 @@ Public Class PPTTests
             Dim box = DirectCast(f.Controls.Find("imgBox", True)(0), Windows.Forms.PictureBox)
             waitFor(Function() box.Visible)
             Assert.Equal(New Size(1000, 99), box.Image.Size)
+        End Using
+        Assert.Empty(saved(outDir))
+        Using f As New PreviewForm
+            f.Show()
+            f.Preview(New PiecingSetting With {.FileFolder = Path.Combine(dir, "missing")})
+            Dim box = DirectCast(f.Controls.Find("imgBox", True)(0), Windows.Forms.PictureBox)
+            waitFor(Function() box.Visible)
+            Assert.True(box.Visible AndAlso box.Image Is Nothing)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheProgressDialogCancelsTheRunAndSavesNothing()
+        makePptx("deck.pptx", 3)
+        Using f As New ProgressForm
+            f.Show()
+            f.Preview(New PiecingSetting With {.FileFolder = inDir, .SaveFolder = outDir})
+            f.Close()
+            Assert.False(f.IsDisposed)
+            waitFor(Function() f.IsDisposed)
+            Assert.True(f.IsDisposed)
         End Using
         Assert.Empty(saved(outDir))
     End Sub

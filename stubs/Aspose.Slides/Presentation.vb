@@ -5,6 +5,7 @@ Imports System.IO
 Imports System.IO.Compression
 
 Public Class Presentation
+    Implements IDisposable
 
     Private Shared ReadOnly P As XNamespace = "http://schemas.openxmlformats.org/presentationml/2006/main"
     Private Shared ReadOnly A As XNamespace = "http://schemas.openxmlformats.org/drawingml/2006/main"
@@ -29,6 +30,12 @@ Public Class Presentation
                 })
             Next
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' The file is read whole and closed in New, so nothing is held here.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
     End Sub
 End Class
 
