@@ -9,10 +9,6 @@ Public Class PPT
     ''' </summary>
     Private Class ImageRect
 
-        Public Sub New()
-
-        End Sub
-
         ''' <summary>
         ''' 表示一个新的拼图，即生成一个拼图相当于分页，下面的图片是属于这个拼图的。调用方可根据此属性判断分页
         ''' </summary>
@@ -26,7 +22,7 @@ Public Class PPT
         ''' </summary>
         Public Property Rect As Rectangle
 
-        Public Overrides Function toString() As String
+        Public Overrides Function ToString() As String
             Return "新页＝" & NewPiecing.ToString()
         End Function
 
@@ -64,8 +60,7 @@ Public Class PPT
                 If queueRects.Count = 0 Then
                     Return
                 End If
-                Dim pageCount = slideCount
-                For i = 0 To pageCount - 1
+                For i = 0 To slideCount - 1
                     ' An empty queue means PiecingMaxCount sheets are full, and the remaining
                     ' slides are left out.
                     If queueRects.Count = 0 Then
@@ -107,11 +102,11 @@ Public Class PPT
                         ' Each slide is rendered at its slot size, so the enlarged first slot of
                         ' layouts 1 and 2 gets a full-resolution render instead of a stretched
                         ' thumbnail.
-                        Using thumImg = slide.GetThumbnail(rect.Rect.Size)
-                            drawImage(ps, g, thumImg, rect.Rect)
+                        Using thumbImg = slide.GetThumbnail(rect.Rect.Size)
+                            drawImage(ps, g, thumbImg, rect.Rect)
                             ' The thumbnail is disposed when this block ends, so a callback that
                             ' keeps it must copy it.
-                            run = cb(ProgressType.Slide, slideCount, i + 1, thumImg)
+                            run = cb(ProgressType.Slide, slideCount, i + 1, thumbImg)
                             If run = False Then
                                 Return
                             End If
@@ -167,13 +162,13 @@ Public Class PPT
     ''' </summary>
     Private Sub saveImg(ps As PiecingSetting, img As Image, fileName As String)
 
-        Dim NewName = Path.GetFileNameWithoutExtension(fileName)
-        Dim imgName = NewName
+        Dim pptName = Path.GetFileNameWithoutExtension(fileName)
+        Dim imgName = pptName
         Dim imgFileName = ""
         ' Every "%名称%" in the pattern becomes the source file name without extension. A pattern
         ' without it is used as it is, so all sheets share that name and get numbered.
         If String.IsNullOrEmpty(ps.FileName) = False Then
-            imgName = ps.FileName.Replace("%名称%", NewName)
+            imgName = ps.FileName.Replace("%名称%", pptName)
         End If
         ' With no save folder, the sheet goes next to its source file.
         If String.IsNullOrEmpty(ps.SaveFolder) Then
@@ -351,11 +346,10 @@ Public Class PPT
 
             piecingCount = piecingCount - 1
             If piecingCount <= 0 Then
-                GoTo BlankPageHandle
+                Exit Do
             End If
         Loop
 
-BlankPageHandle:
         Return imgRects
     End Function
 
