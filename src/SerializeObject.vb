@@ -7,7 +7,7 @@ Public Class SerializeObject
     ''' Any serialization failure, such as a type not marked serializable, returns an empty array
     ''' instead of throwing.
     ''' </summary>
-    Public Shared Function [Serialize](Of T)(ByVal obj As T) As Byte()
+    Public Shared Function Serialize(Of T)(ByVal obj As T) As Byte()
         Try
             Dim bf As New BinaryFormatter(Nothing, New StreamingContext(StreamingContextStates.Clone))
             Using ms As New MemoryStream()
